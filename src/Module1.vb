@@ -5,11 +5,6 @@ Module Module1
 
     Public Sub main()
 
-        'FileSystemObject オブジェクト作成
-        Dim fso As Scripting.FileSystemObject
-        fso = New Scripting.FileSystemObject
-
-
         Dim cmd As String
         cmd = Command()
 
@@ -49,7 +44,6 @@ Module Module1
                     MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, _
                     "ClipPathName")
 
-            fso = Nothing
             End
 
         End If
